@@ -2,10 +2,8 @@
 Public Class MCCBTests
     Inherits HostedControl
 
-    Private Const Rows3 = "Ann,Oslo|Bob,Rome|Joanna,Paris"
-
     Private Sub FillRows3()
-        Fill(Rows3.Split("|"c))
+        Fill("Ann,Oslo", "Bob,Rome", "Joanna,Paris")
     End Sub
 
     <Fact>
