@@ -141,7 +141,6 @@ Public Class MCCBTests
         FillRows3()
         Combo.MaxItemsDisp = 2
         Assert.Equal(38 + 2 * 17 + 1, Combo.Height)
-        Combo.DropDown()
         Combo.HeaderHeight = 25
         Combo.BoxHeight = 30
         Assert.Equal(25 + 30 - 1 + 35, Combo.Height)
