@@ -429,12 +429,12 @@ Public Class MCCB
         Dim i As Integer
         For i = _FNI_iFrom To _ItemsCount - 1
             ' The match is a case-insensitive substring search within the cell.
-            If InStr(MyLV.Items(i).SubItems(ColumnIndex).Text, _
+            If ColumnIndex < MyLV.Items(i).SubItems.Count AndAlso InStr(MyLV.Items(i).SubItems(ColumnIndex).Text, _
             SearchString, CompareMethod.Text) > 0 Then
                 FoundPrev = True
+                If _SelectedIndex >= 0 Then MyLV.Items(_SelectedIndex).Selected = False 'De-Select previous SelectedIndex
                 _SelectedIndex = i
                 SubItems = CType(GetSubItems(), String())
-                If _SelectedIndex >= 0 Then MyLV.Items(_SelectedIndex).Selected = False 'De-Select previous SelectedIndex
                 ' Selecting the row runs MyLV_ItemSelectionChanged, which collapses the list and
                 ' raises ItemSelectionChanged. ShowHideList(True) below then reopens it.
                 MyLV.Items(_SelectedIndex).Selected = True 'Select new SelectedIndex
@@ -446,7 +446,9 @@ Public Class MCCB
         ' After a match, i is the matched row, so the next call starts one row further.
         _FNI_iFrom = i 'update for checking cases of same ColumnIndex & SearchString
         If Not FoundPrev And i = _ItemsCount Then
-            'if didnt find the Next one either, then system has looped and message generated
+            'if didnt find the Next one either, then system has looped and message generated;
+            'the same call again starts over at row 0
+            _FNI_iFrom = -1
             MsgBox("No match...", MsgBoxStyle.Information, "Info")
             ' A finished search returns Nothing, while invalid arguments return an empty array
             ' sized to the column count.
@@ -459,6 +461,7 @@ Public Class MCCB
         MyLV.Items.Clear()
         _ItemsCount = 0
         _SelectedIndex = -1
+        _FNIlastIdx = -1 'the next FindNextItem starts at row 0
         ' Only the boxes are emptied; headers and columns stay.
         For i As Integer = 0 To _ColumnIndex
             Me.Controls("Box" & i.ToString).Text = ""
@@ -550,15 +553,16 @@ Public Class MCCB
 
     Private Sub ShowSelectedItem()
         For i As Integer = 0 To _ColumnIndex
-            Me.Controls("Box" & i.ToString).Text = _
-                MyLV.Items(_SelectedIndex).SubItems(i).Text
+            ' A row added with fewer values than columns shows its missing values as "".
+            Me.Controls("Box" & i.ToString).Text = If(i < MyLV.Items(_SelectedIndex).SubItems.Count, _
+                MyLV.Items(_SelectedIndex).SubItems(i).Text, "")
         Next
     End Sub
 
     Private Function GetSubItems() As System.Array
         Dim SubItems(_ColumnIndex) As String
         For i As Integer = 0 To _ColumnIndex
-            SubItems(i) = MyLV.Items(_SelectedIndex).SubItems(i).Text
+            SubItems(i) = If(i < MyLV.Items(_SelectedIndex).SubItems.Count, MyLV.Items(_SelectedIndex).SubItems(i).Text, "")
         Next
         Return SubItems
     End Function

@@ -57,6 +57,11 @@ Public Class MCCBTests
         Assert.Equal({"Error: Last Index = 2"}, MessagesOf(Sub() Combo.SelectedIndex = 3))
         Assert.Equal(1, Combo.SelectedIndex)
         Assert.Equal("Bob", Part("Box0").Text)
+
+        Combo.AddRow(New String() {"Cy"})
+        Combo.SelectedIndex = 3
+        Assert.Equal({"Cy", ""}, Raised)
+        Assert.Equal("", Part("Box1").Text)
     End Sub
 
     <Fact>
@@ -71,7 +76,12 @@ Public Class MCCBTests
         Dim found As System.Array = {}
         Assert.Equal({"Info: No match..."}, MessagesOf(Sub() found = Combo.FindNextItem(0, "AN")))
         Assert.Null(found)
+        Assert.Equal({"Ann", "Oslo"}, Combo.FindNextItem(0, "AN"))
         Assert.Equal({"Ann", "Oslo"}, Combo.FindNextItem(0, "n"))
+
+        Combo.AddRow(New String() {"Cy"})
+        Combo.AddRow(New String() {"Dan", "Lyon"})
+        Assert.Equal({"Dan", "Lyon"}, Combo.FindNextItem(1, "lyon"))
     End Sub
 
     <Fact>
@@ -95,6 +105,9 @@ Public Class MCCBTests
         Assert.Equal("", Part("Box1").Text)
         Assert.Equal(-1, Combo.SelectedIndex)
         Assert.Equal(38, Combo.Height)
+
+        Combo.AddRow(New String() {"Ann", "Rome"})
+        Assert.Equal({"Ann", "Rome"}, Combo.FindNextItem(1, "rome"))
     End Sub
 
     <Fact>
