@@ -14,8 +14,8 @@ Public Class MCCB
     Private _ListBackColor As Color = Drawing.Color.White
     Private _ListForeColor As Color = Drawing.Color.Black
     Private _ListBorderStyle As BorderStyle = BorderStyle.FixedSingle
-    Private _ListFontStyle As Byte = 0 'VB6 behaviour
-    Private _LayerOrder As Byte = 0 'Same as VB6 behaviour
+    Private _ListFontStyle As Byte = LFStyle.SameAsControl 'VB6 behaviour
+    Private _LayerOrder As Byte = LayOrder.Normal 'Same as VB6 behaviour
     ''' <summary>
     ''' A value of -1 means no row is selected.
     ''' </summary>
@@ -68,9 +68,9 @@ Public Class MCCB
     End Sub
 
     Private Sub MCCB_FontChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.FontChanged
-        ' A _ListFontStyle of 0 (SameAsControl) copies the control's font style into the list.
+        ' A _ListFontStyle of SameAsControl copies the control's font style into the list.
         ' Otherwise the list uses the same font with Regular style.
-        MyLV.Font = New Drawing.Font(Me.Font, If(_ListFontStyle = 0, Me.Font.Style, FontStyle.Regular))
+        MyLV.Font = New Drawing.Font(Me.Font, If(_ListFontStyle = LFStyle.SameAsControl, Me.Font.Style, FontStyle.Regular))
     End Sub
     '-------------------------------END & UserControl FORM EVENTS---------------------------------
 
@@ -253,12 +253,11 @@ Public Class MCCB
             Return _LayerOrder
         End Get
         Set(ByVal value As LayOrder)
-            ' Normal undoes the earlier action: coming from SendToBack (2) it brings the control
-            ' to front, and coming from BringToFront (1) it sends it back. The numbers follow the
-            ' LayOrder order.
-            If value = LayOrder.BringToFront Or (value = LayOrder.Normal And _LayerOrder = 2) Then
+            ' Normal undoes the earlier action: coming from SendToBack it brings the control to
+            ' front, and coming from BringToFront it sends it back.
+            If value = LayOrder.BringToFront Or (value = LayOrder.Normal And _LayerOrder = LayOrder.SendToBack) Then
                 Me.BringToFront()
-            ElseIf value = LayOrder.SendToBack Or (value = LayOrder.Normal And _LayerOrder = 1) Then
+            ElseIf value = LayOrder.SendToBack Or (value = LayOrder.Normal And _LayerOrder = LayOrder.BringToFront) Then
                 Me.SendToBack()
             End If
             _LayerOrder = value
