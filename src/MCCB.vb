@@ -302,16 +302,15 @@ Public Class MCCB
     Public Sub AddColumn(ByVal Width As Integer, ByVal Text As String, _
                          Optional ByVal Align As HorizontalAlignment = HorizontalAlignment.Left)
         Dim lvHdr, lvBox As Label
-        Dim lvTextAlign As Integer
+        Dim lvTextAlign As ContentAlignment
         Select Case Align
             Case HorizontalAlignment.Right
-                ' These are the ContentAlignment values MiddleRight, MiddleCenter and MiddleLeft,
-                ' which turn the list's HorizontalAlignment into label alignment.
-                lvTextAlign = &H40
+                ' The list's HorizontalAlignment is turned into label alignment.
+                lvTextAlign = ContentAlignment.MiddleRight
             Case HorizontalAlignment.Center
-                lvTextAlign = &H20
+                lvTextAlign = ContentAlignment.MiddleCenter
             Case Else
-                lvTextAlign = &H10
+                lvTextAlign = ContentAlignment.MiddleLeft
         End Select
 
         Me.SuspendLayout()
