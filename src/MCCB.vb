@@ -497,8 +497,6 @@ Public Class MCCB
     Private Sub MyLV_ItemSelectionChanged(ByVal sender As System.Object, _
         ByVal e As System.Windows.Forms.ListViewItemSelectionChangedEventArgs) _
         Handles MyLV.ItemSelectionChanged
-        Dim SubItems(_ColumnIndex) As String
-
         ' Deselections are skipped, so ItemSelectionChanged fires only for a newly selected row.
         If e.IsSelected Then
             _SelectedIndex = e.ItemIndex
