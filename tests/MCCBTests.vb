@@ -1,8 +1,8 @@
-''' <summary>One test a job of the control (shared/JOBS.md), each with the checks it rests on.</summary>
+''' <summary>Tests of what the control does for a program, each with the checks it rests on.</summary>
 Public Class MCCBTests
     Inherits HostedControl
 
-    Private Sub FillRows3()
+    Private Sub FillThreeRows()
         Fill("Ann,Oslo", "Bob,Rome", "Joanna,Paris")
     End Sub
 
@@ -46,7 +46,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub SelectedIndex_ShowsRowRaisesEventAndClosesList()
-        FillRows3()
+        FillThreeRows()
         Combo.DropDown()
         Combo.SelectedIndex = 1
         Assert.Equal({"Bob", "Rome"}, Raised)
@@ -66,7 +66,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub FindNextItem_GoesFromMatchToMatchThenSaysNoMatch()
-        FillRows3()
+        FillThreeRows()
         Assert.Equal({"Ann", "Oslo"}, Combo.FindNextItem(0, "AN"))
         Assert.Equal("Oslo", Part("Box1").Text)
         Assert.Equal(38 + 52, Combo.Height)
@@ -86,7 +86,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub FindNextItem_RefusesColumnIndexOutOfRange()
-        FillRows3()
+        FillThreeRows()
         Dim found As System.Array = Nothing
         Assert.Equal({"Error: ColumnIndex cannot be negative..."}, MessagesOf(Sub() found = Combo.FindNextItem(-1, "a")))
         Assert.Equal(New String(1) {}, found)
@@ -97,7 +97,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub Clear_RemovesRowsEmptiesBoxesAndClosesList()
-        FillRows3()
+        FillThreeRows()
         Combo.FindNextItem(1, "rome")
         Combo.Clear()
         Assert.Equal(0, List.Items.Count)
@@ -115,7 +115,7 @@ Public Class MCCBTests
         Fill()
         Combo.DropDown()
         Assert.Equal(38, Combo.Height)
-        FillRows3()
+        FillThreeRows()
         Combo.DropDown()
         Assert.Equal(3 * 17 + 1, List.Height)
         Assert.Equal(38 + 52, Combo.Height)
@@ -123,7 +123,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub DropButton_ClickTogglesListAndHoverHighlights()
-        FillRows3()
+        FillThreeRows()
         Dim button = Part("LblDrop")
         Mouse(button, "OnClick")
         Assert.Equal(38 + 52, Combo.Height)
@@ -140,7 +140,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub PickingARow_ShowsItClosesListAndRaisesEvent()
-        FillRows3()
+        FillThreeRows()
         Combo.DropDown()
         List.Items(2).Selected = True
         Assert.Equal({"Joanna", "Paris"}, Raised)
@@ -151,7 +151,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub Styling_AppliesToEveryColumnAndLaysOutAgain()
-        FillRows3()
+        FillThreeRows()
         Combo.MaxItemsDisp = 2
         Assert.Equal(38 + 2 * 17 + 1, Combo.Height)
         Combo.HeaderHeight = 25
@@ -199,7 +199,7 @@ Public Class MCCBTests
 
     <Fact>
     Public Sub Size_OutsideResizeIsUndone()
-        FillRows3()
+        FillThreeRows()
         Combo.Height = 200
         Assert.Equal(38, Combo.Height)
         Combo.DropDown()
